@@ -194,7 +194,7 @@ L0:
     ''' to Chr(0) with Handled stops it from being typed.
     ''' </summary>
     Private Sub payrollName_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles payrollName.KeyPress
-        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Integer = AscW(eventArgs.KeyChar)
 
         Dim X() As Char = {"\", "/", ":", "*", "?", """", "<", ">", "|"}
         If InCharArr(X, eventArgs.KeyChar) Then
@@ -205,7 +205,7 @@ L0:
             KeyAscii = 0
         End If
 
-        eventArgs.KeyChar = Chr(KeyAscii)
+        eventArgs.KeyChar = ChrW(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
@@ -225,12 +225,12 @@ L0:
         End Function
     End Class
     Private Sub HMRCOfficeName_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles HMRCOfficeName.KeyPress
-        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Integer = AscW(eventArgs.KeyChar)
         If eventArgs.KeyChar = "\" Then
             KeyAscii = 0
         End If
 
-        eventArgs.KeyChar = Chr(KeyAscii)
+        eventArgs.KeyChar = ChrW(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
@@ -272,90 +272,90 @@ L0:
         End If
     End Sub
     Private Sub SenderID_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles SenderID.KeyPress
-        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Integer = AscW(eventArgs.KeyChar)
 
         If eventArgs.KeyChar = "\" Then
             KeyAscii = 0
         End If
 
-        eventArgs.KeyChar = Chr(KeyAscii)
+        eventArgs.KeyChar = ChrW(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
     End Sub
     Private Sub SenderPassword_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles SenderPassword.KeyPress
-        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Integer = AscW(eventArgs.KeyChar)
         If eventArgs.KeyChar = "\" Then
             KeyAscii = 0
         End If
 
-        eventArgs.KeyChar = Chr(KeyAscii)
+        eventArgs.KeyChar = ChrW(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
     End Sub
     Private Sub ContactTtl_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles ContactTtl.KeyPress
-        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Integer = AscW(eventArgs.KeyChar)
         If eventArgs.KeyChar = "\" Then
             KeyAscii = 0
         End If
 
-        eventArgs.KeyChar = Chr(KeyAscii)
+        eventArgs.KeyChar = ChrW(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
     End Sub
     Private Sub ContactFore1_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles ContactFore1.KeyPress
-        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Integer = AscW(eventArgs.KeyChar)
         If eventArgs.KeyChar = "\" Then
             KeyAscii = 0
         End If
 
-        eventArgs.KeyChar = Chr(KeyAscii)
+        eventArgs.KeyChar = ChrW(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
     End Sub
     Private Sub ContactFore2_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles ContactFore2.KeyPress
-        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Integer = AscW(eventArgs.KeyChar)
         If eventArgs.KeyChar = "\" Then
             KeyAscii = 0
         End If
 
-        eventArgs.KeyChar = Chr(KeyAscii)
+        eventArgs.KeyChar = ChrW(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
     End Sub
     Private Sub ContactSur_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles ContactSur.KeyPress
-        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Integer = AscW(eventArgs.KeyChar)
         If eventArgs.KeyChar = "\" Then
             KeyAscii = 0
         End If
 
-        eventArgs.KeyChar = Chr(KeyAscii)
+        eventArgs.KeyChar = ChrW(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
     End Sub
     Private Sub ContactTelNo_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles contactTelNo.KeyPress
-        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Integer = AscW(eventArgs.KeyChar)
         If eventArgs.KeyChar = "\" Then
             KeyAscii = 0
         End If
 
-        eventArgs.KeyChar = Chr(KeyAscii)
+        eventArgs.KeyChar = ChrW(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
     End Sub
     Private Sub ECON_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
-        Dim KeyAscii As Short = Asc(UCase(eventArgs.KeyChar))
+        Dim KeyAscii As Integer = AscW(UCase(eventArgs.KeyChar))
         If eventArgs.KeyChar = "\" Then
             KeyAscii = 0
         End If
 
-        eventArgs.KeyChar = Chr(KeyAscii)
+        eventArgs.KeyChar = ChrW(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
@@ -385,11 +385,11 @@ L0:
         End If
     End Sub
     Private Sub Address_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles empAddress4.KeyPress, empAddress3.KeyPress, empAddress2.KeyPress, empAddress1.KeyPress, empPostcode.KeyPress, empName.KeyPress
-        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+        Dim KeyAscii As Integer = AscW(eventArgs.KeyChar)
         If eventArgs.KeyChar = "\" Then
             KeyAscii = 0
         End If
-        eventArgs.KeyChar = Chr(KeyAscii)
+        eventArgs.KeyChar = ChrW(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
@@ -518,7 +518,7 @@ L0:
         TaxRef.Text = PRObj.TaxRef 'String
         SelfAssUnTaxRef.Text = PRObj.SelfAssUnTaxRef 'String
         CorpTaxRef.Text = PRObj.CorpTaxRef 'String
-        senderType.Text = PRObj.senderType 'String
+        senderType.SelectedIndex = senderType.FindStringExact(PRObj.senderType) 'String
 
         ' These placeholders are display only. SavePRRec never writes them back while TestMode is
         ' on.
@@ -600,9 +600,9 @@ L0:
         If IsBlank() Then Exit Function
         If AutoSave() Then
             Dim LI As ListViewItem
-            ' After the save, the list row for this ID is brought up to date. When the ID is not
-            ' positive, a new row is added with that ID as its tag instead.
-            If PRObj.ID > 0 Then
+            ' After the save, the list row for this ID is brought up to date. When the list has no
+            ' row for it yet, as for a record just saved for the first time, a new row is added.
+            If Not misc.GetLVIByData(lvPayrolls, PRObj.ID) Is Nothing Then
                 LI = misc.GetLVIByData(lvPayrolls, PRObj.ID)
                 If Not LI Is Nothing Then
                     LI.Tag = CStr(PRObj.ID)

@@ -240,6 +240,7 @@ Public Class PayrollsTests
     Public Sub SelectingPayrollSavesTouchedRecordThenLoadsIt()
         Open()
         FillValid()
+        F.senderType.Text = "Agent"
         F.SaveBtn.PerformClick()
         F.AddNewBtn.PerformClick()
         FillValid()
@@ -247,13 +248,21 @@ Public Class PayrollsTests
         F.SenderID.Text = "ID2"
         F.SaveBtn.PerformClick()
         SelectRow("Acme")
-        Assert.Equal({"ID1", "pw1"}, {F.SenderID.Text, F.SenderPassword.Text})
+        Assert.Equal({"ID1", "pw1", "Agent"}, {F.SenderID.Text, F.SenderPassword.Text, F.senderType.Text})
         F.payrollName.Text = "Acme Two"
         SelectRow("Bolt")
-        Assert.Equal("ID2", F.SenderID.Text)
+        Assert.Equal({"ID2", ""}, {F.SenderID.Text, F.senderType.Text})
         Assert.Equal("Acme Two", Stored(1).payrollName)
         Assert.Equal(0, Stored(3).ID)
         Assert.Equal({"Acme Two", "Bolt"}, Names())
+        ' A new record is listed once saved, whichever column the list is sorted on.
+        F.AddNewBtn.PerformClick()
+        FillValid()
+        F.payrollName.Text = "Cole"
+        Raise(F.lvPayrolls, "OnColumnClick", New ColumnClickEventArgs(1))
+        SelectRow("Acme Two")
+        Assert.Equal({"Acme Two", "Bolt", "Cole"}, Names().OrderBy(Function(N) N))
+        SelectRow("Bolt")
         ' A refused save keeps the current record on the form and in the list's selection.
         F.payrollName.Text = ""
         SelectRow("Acme Two")
@@ -425,6 +434,7 @@ Public Class PayrollsTests
     Public Sub TypingFiltersKeysAndDateBoxesFormatDates()
         Open()
         Assert.Equal("ab", Typed(F.payrollName, "a\/:*?""<>|b"))
+        Assert.Equal("Tŷ Môn", Typed(F.empAddress1, "Tŷ Môn"))
         Assert.Equal("12", Typed(F.HMRCOfficeNo, "1a2"))
         Assert.Equal("3", Typed(F.SelfAssUnTaxRef, "3-"))
         Assert.Equal("4", Typed(F.CorpTaxRef, "x4"))
