@@ -602,13 +602,11 @@ L0:
             Dim LI As ListViewItem
             ' After the save, the list row for this ID is brought up to date. When the list has no
             ' row for it yet, as for a record just saved for the first time, a new row is added.
-            If Not misc.GetLVIByData(lvPayrolls, PRObj.ID) Is Nothing Then
-                LI = misc.GetLVIByData(lvPayrolls, PRObj.ID)
-                If Not LI Is Nothing Then
-                    LI.Tag = CStr(PRObj.ID)
-                    LI.SubItems(0).Text = PRObj.payrollName
-                    LI.SubItems(1).Text = PRObj.HMRCOfficeRef
-                End If
+            LI = misc.GetLVIByData(lvPayrolls, PRObj.ID)
+            If Not LI Is Nothing Then
+                LI.Tag = CStr(PRObj.ID)
+                LI.SubItems(0).Text = PRObj.payrollName
+                LI.SubItems(1).Text = PRObj.HMRCOfficeRef
             Else
                 LI = lvPayrolls.Items.Add(PRObj.payrollName)
                 LI.Tag = CStr(PRObj.ID)
