@@ -35,13 +35,13 @@ Partial Class Payrolls
 	Public WithEvents Label12 As System.Windows.Forms.Label
 	Public WithEvents Label13 As System.Windows.Forms.Label
 	Public WithEvents Label14 As System.Windows.Forms.Label
-	Public WithEvents c As System.Windows.Forms.GroupBox
+	Public WithEvents gbContact As System.Windows.Forms.GroupBox
 	Public WithEvents Label1 As System.Windows.Forms.Label
 	Public WithEvents Label2 As System.Windows.Forms.Label
 	Public WithEvents Label5 As System.Windows.Forms.Label
 	Public WithEvents Label7 As System.Windows.Forms.Label
 	Public WithEvents Label8 As System.Windows.Forms.Label
-	Public WithEvents v As System.Windows.Forms.GroupBox
+	Public WithEvents gbPayrollDetails As System.Windows.Forms.GroupBox
 	Public WithEvents _lvPayrolls_ColumnHeader_1 As System.Windows.Forms.ColumnHeader
 	Public WithEvents _lvPayrolls_ColumnHeader_2 As System.Windows.Forms.ColumnHeader
 	Public WithEvents lvPayrolls As System.Windows.Forms.ListView
@@ -56,7 +56,7 @@ Partial Class Payrolls
         Me.CloseBtn = New System.Windows.Forms.Button
         Me.SaveBtn = New System.Windows.Forms.Button
         Me.AddNewBtn = New System.Windows.Forms.Button
-        Me.v = New System.Windows.Forms.GroupBox
+        Me.gbPayrollDetails = New System.Windows.Forms.GroupBox
         Me.gbAppLevy = New System.Windows.Forms.GroupBox
         Me.lblALConCompLA = New System.Windows.Forms.Label
         Me.ALConCompLA = New System.Windows.Forms.TextBox
@@ -92,7 +92,7 @@ Partial Class Payrolls
         Me.TaxRef = New System.Windows.Forms.TextBox
         Me.SenderPassword = New System.Windows.Forms.TextBox
         Me.SenderID = New System.Windows.Forms.TextBox
-        Me.c = New System.Windows.Forms.GroupBox
+        Me.gbContact = New System.Windows.Forms.GroupBox
         Me.ContactFore2 = New System.Windows.Forms.TextBox
         Me.ContactSur = New System.Windows.Forms.TextBox
         Me.ContactFore1 = New System.Windows.Forms.TextBox
@@ -123,9 +123,9 @@ Partial Class Payrolls
         Me.DeleteBtn = New System.Windows.Forms.Button
         Me.ImportPRBtn = New System.Windows.Forms.Button
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
-        Me.v.SuspendLayout()
+        Me.gbPayrollDetails.SuspendLayout()
         Me.gbAppLevy.SuspendLayout()
-        Me.c.SuspendLayout()
+        Me.gbContact.SuspendLayout()
         Me.Frame1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
         Me.SuspendLayout()
@@ -169,57 +169,57 @@ Partial Class Payrolls
         Me.AddNewBtn.Text = "Add New"
         Me.AddNewBtn.UseVisualStyleBackColor = False
         '
-        'v
+        'gbPayrollDetails
         '
-        Me.v.BackColor = System.Drawing.SystemColors.Control
-        Me.v.Controls.Add(Me.gbAppLevy)
-        Me.v.Controls.Add(Me.currTaxYearEndDate)
-        Me.v.Controls.Add(Me.lblcurrTaxYearEndDate)
-        Me.v.Controls.Add(Me.Label20)
-        Me.v.Controls.Add(Me.Label3)
-        Me.v.Controls.Add(Me.HMRCOfficeNo)
-        Me.v.Controls.Add(Me.HMRCOfficeRef)
-        Me.v.Controls.Add(Me.Label4)
-        Me.v.Controls.Add(Me.Label21)
-        Me.v.Controls.Add(Me.empPostcode)
-        Me.v.Controls.Add(Me.Label10)
-        Me.v.Controls.Add(Me.empName)
-        Me.v.Controls.Add(Me.empAddress1)
-        Me.v.Controls.Add(Me.empAddress2)
-        Me.v.Controls.Add(Me.empAddress3)
-        Me.v.Controls.Add(Me.empAddress4)
-        Me.v.Controls.Add(Me.Label18)
-        Me.v.Controls.Add(Me.Label19)
-        Me.v.Controls.Add(Me.defDate)
-        Me.v.Controls.Add(Me.lbldefDate)
-        Me.v.Controls.Add(Me.SelfAssUnTaxRef)
-        Me.v.Controls.Add(Me.CorpTaxRef)
-        Me.v.Controls.Add(Me.Label16)
-        Me.v.Controls.Add(Me.Label17)
-        Me.v.Controls.Add(Me.senderType)
-        Me.v.Controls.Add(Me.Label6)
-        Me.v.Controls.Add(Me.payrollName)
-        Me.v.Controls.Add(Me.HMRCOfficeName)
-        Me.v.Controls.Add(Me.TaxRef)
-        Me.v.Controls.Add(Me.SenderPassword)
-        Me.v.Controls.Add(Me.SenderID)
-        Me.v.Controls.Add(Me.c)
-        Me.v.Controls.Add(Me.Label1)
-        Me.v.Controls.Add(Me.Label2)
-        Me.v.Controls.Add(Me.Label5)
-        Me.v.Controls.Add(Me.Label7)
-        Me.v.Controls.Add(Me.Label8)
-        Me.v.Controls.Add(Me.Ceased)
-        Me.v.Controls.Add(Me.lblDSC)
-        Me.v.Controls.Add(Me.DateCeased)
-        Me.v.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.v.Location = New System.Drawing.Point(10, 118)
-        Me.v.Name = "v"
-        Me.v.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.v.Size = New System.Drawing.Size(785, 402)
-        Me.v.TabIndex = 1
-        Me.v.TabStop = False
-        Me.v.Text = " Payroll Details "
+        Me.gbPayrollDetails.BackColor = System.Drawing.SystemColors.Control
+        Me.gbPayrollDetails.Controls.Add(Me.gbAppLevy)
+        Me.gbPayrollDetails.Controls.Add(Me.currTaxYearEndDate)
+        Me.gbPayrollDetails.Controls.Add(Me.lblcurrTaxYearEndDate)
+        Me.gbPayrollDetails.Controls.Add(Me.Label20)
+        Me.gbPayrollDetails.Controls.Add(Me.Label3)
+        Me.gbPayrollDetails.Controls.Add(Me.HMRCOfficeNo)
+        Me.gbPayrollDetails.Controls.Add(Me.HMRCOfficeRef)
+        Me.gbPayrollDetails.Controls.Add(Me.Label4)
+        Me.gbPayrollDetails.Controls.Add(Me.Label21)
+        Me.gbPayrollDetails.Controls.Add(Me.empPostcode)
+        Me.gbPayrollDetails.Controls.Add(Me.Label10)
+        Me.gbPayrollDetails.Controls.Add(Me.empName)
+        Me.gbPayrollDetails.Controls.Add(Me.empAddress1)
+        Me.gbPayrollDetails.Controls.Add(Me.empAddress2)
+        Me.gbPayrollDetails.Controls.Add(Me.empAddress3)
+        Me.gbPayrollDetails.Controls.Add(Me.empAddress4)
+        Me.gbPayrollDetails.Controls.Add(Me.Label18)
+        Me.gbPayrollDetails.Controls.Add(Me.Label19)
+        Me.gbPayrollDetails.Controls.Add(Me.defDate)
+        Me.gbPayrollDetails.Controls.Add(Me.lbldefDate)
+        Me.gbPayrollDetails.Controls.Add(Me.SelfAssUnTaxRef)
+        Me.gbPayrollDetails.Controls.Add(Me.CorpTaxRef)
+        Me.gbPayrollDetails.Controls.Add(Me.Label16)
+        Me.gbPayrollDetails.Controls.Add(Me.Label17)
+        Me.gbPayrollDetails.Controls.Add(Me.senderType)
+        Me.gbPayrollDetails.Controls.Add(Me.Label6)
+        Me.gbPayrollDetails.Controls.Add(Me.payrollName)
+        Me.gbPayrollDetails.Controls.Add(Me.HMRCOfficeName)
+        Me.gbPayrollDetails.Controls.Add(Me.TaxRef)
+        Me.gbPayrollDetails.Controls.Add(Me.SenderPassword)
+        Me.gbPayrollDetails.Controls.Add(Me.SenderID)
+        Me.gbPayrollDetails.Controls.Add(Me.gbContact)
+        Me.gbPayrollDetails.Controls.Add(Me.Label1)
+        Me.gbPayrollDetails.Controls.Add(Me.Label2)
+        Me.gbPayrollDetails.Controls.Add(Me.Label5)
+        Me.gbPayrollDetails.Controls.Add(Me.Label7)
+        Me.gbPayrollDetails.Controls.Add(Me.Label8)
+        Me.gbPayrollDetails.Controls.Add(Me.Ceased)
+        Me.gbPayrollDetails.Controls.Add(Me.lblDSC)
+        Me.gbPayrollDetails.Controls.Add(Me.DateCeased)
+        Me.gbPayrollDetails.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.gbPayrollDetails.Location = New System.Drawing.Point(10, 118)
+        Me.gbPayrollDetails.Name = "gbPayrollDetails"
+        Me.gbPayrollDetails.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.gbPayrollDetails.Size = New System.Drawing.Size(785, 402)
+        Me.gbPayrollDetails.TabIndex = 1
+        Me.gbPayrollDetails.TabStop = False
+        Me.gbPayrollDetails.Text = " Payroll Details "
         '
         'gbAppLevy
         '
@@ -669,26 +669,26 @@ Partial Class Payrolls
         Me.SenderID.Size = New System.Drawing.Size(153, 20)
         Me.SenderID.TabIndex = 19
         '
-        'c
+        'gbContact
         '
-        Me.c.BackColor = System.Drawing.SystemColors.Control
-        Me.c.Controls.Add(Me.ContactFore2)
-        Me.c.Controls.Add(Me.ContactSur)
-        Me.c.Controls.Add(Me.ContactFore1)
-        Me.c.Controls.Add(Me.ContactTtl)
-        Me.c.Controls.Add(Me.contactTelNo)
-        Me.c.Controls.Add(Me.Label11)
-        Me.c.Controls.Add(Me.Label12)
-        Me.c.Controls.Add(Me.Label13)
-        Me.c.Controls.Add(Me.Label14)
-        Me.c.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.c.Location = New System.Drawing.Point(379, 7)
-        Me.c.Name = "c"
-        Me.c.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.c.Size = New System.Drawing.Size(400, 124)
-        Me.c.TabIndex = 29
-        Me.c.TabStop = False
-        Me.c.Text = " Contact "
+        Me.gbContact.BackColor = System.Drawing.SystemColors.Control
+        Me.gbContact.Controls.Add(Me.ContactFore2)
+        Me.gbContact.Controls.Add(Me.ContactSur)
+        Me.gbContact.Controls.Add(Me.ContactFore1)
+        Me.gbContact.Controls.Add(Me.ContactTtl)
+        Me.gbContact.Controls.Add(Me.contactTelNo)
+        Me.gbContact.Controls.Add(Me.Label11)
+        Me.gbContact.Controls.Add(Me.Label12)
+        Me.gbContact.Controls.Add(Me.Label13)
+        Me.gbContact.Controls.Add(Me.Label14)
+        Me.gbContact.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.gbContact.Location = New System.Drawing.Point(379, 7)
+        Me.gbContact.Name = "gbContact"
+        Me.gbContact.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.gbContact.Size = New System.Drawing.Size(400, 124)
+        Me.gbContact.TabIndex = 29
+        Me.gbContact.TabStop = False
+        Me.gbContact.Text = " Contact "
         '
         'ContactFore2
         '
@@ -1067,7 +1067,7 @@ Partial Class Payrolls
         Me.Controls.Add(Me.DeleteBtn)
         Me.Controls.Add(Me.CloseBtn)
         Me.Controls.Add(Me.SaveBtn)
-        Me.Controls.Add(Me.v)
+        Me.Controls.Add(Me.gbPayrollDetails)
         Me.Controls.Add(Me.Frame1)
         Me.Cursor = System.Windows.Forms.Cursors.Default
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
@@ -1081,12 +1081,12 @@ Partial Class Payrolls
         Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Hide
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "   Payrolls"
-        Me.v.ResumeLayout(False)
-        Me.v.PerformLayout()
+        Me.gbPayrollDetails.ResumeLayout(False)
+        Me.gbPayrollDetails.PerformLayout()
         Me.gbAppLevy.ResumeLayout(False)
         Me.gbAppLevy.PerformLayout()
-        Me.c.ResumeLayout(False)
-        Me.c.PerformLayout()
+        Me.gbContact.ResumeLayout(False)
+        Me.gbContact.PerformLayout()
         Me.Frame1.ResumeLayout(False)
         Me.GroupBox2.ResumeLayout(False)
         Me.GroupBox2.PerformLayout()
