@@ -143,15 +143,15 @@ L0:
     End Sub
 
     Private Sub lvPayrolls_ItemClick(ByVal Item As ListViewItem)
-        ' Tags are strings, so both sides go through Val. When the auto-save is refused, the list
+        ' Tags are strings, so they go through Val. When the auto-save is refused, the list
         ' selection is moved back to the record still on the form.
-        If Val(Item.Tag) <> Val(PRObj.ID) And AllowLoading Then
+        If Val(Item.Tag) <> PRObj.ID And AllowLoading Then
             If ChkTouched() Then
                 LoadData(Val(Item.Tag))
-                Last_prID = Val(PRObj.ID)
+                Last_prID = PRObj.ID
             Else
-                If Val(PRObj.ID) > 0 Then
-                    misc.setLVByData(lvPayrolls, Val(PRObj.ID))
+                If PRObj.ID > 0 Then
+                    misc.setLVByData(lvPayrolls, PRObj.ID)
                 End If
             End If
         End If
@@ -400,7 +400,6 @@ L0:
     ''' </summary>
     Private Function Save(Optional ByRef NoCls As Boolean = False) As Boolean
         Dim delPRRec As Boolean
-        Dim pID As Integer
         Save = False
         If Trim(payrollName.Text) = "" Then
             MsgBox("Please enter a payroll name.", MsgBoxStyle.Exclamation, "Invalid Value")
@@ -413,7 +412,7 @@ L0:
         SavePRRec()
         delPRRec = PRObj.DoNotSubmit
         PopLV()
-        Last_prID = Val(PRObj.ID)
+        Last_prID = PRObj.ID
         ' A record flagged DoNotSubmit is reloaded so the user can correct it. Otherwise a blank
         ' record is started, unless the list holds exactly one payroll.
         If delPRRec Then
@@ -433,7 +432,7 @@ L0:
         HasPayments = False
         If IsPayroll Then
             If PRObj.CurrTaxYrEndDate = Trim(FormatStoredDate(currTaxYearEndDate.Text)) Then Exit Function
-            If DataCon.NoOfPayments(Val(PRObj.ID)) > 0 Then HasPayments = True
+            If DataCon.NoOfPayments(PRObj.ID) > 0 Then HasPayments = True
         End If
     End Function
     Private Sub SavePRRec()
@@ -468,7 +467,7 @@ L0:
         ' Visible reads False while any parent is hidden. These levy values are therefore only
         ' written while the levy group is showing; otherwise PRObj keeps what was loaded.
         If ALConCompLA.Visible Then
-            PRObj.ALConCompLevyAll = FormatC(CStr(ALConCompLA.Text))
+            PRObj.ALConCompLevyAll = FormatC(ALConCompLA.Text)
             If chkNotReqAL.Checked Then PRObj.ALNotReq = "yes" Else PRObj.ALNotReq = "no"
         End If
         If Ceased.Checked Then PRObj.Ceased = "yes" Else PRObj.Ceased = "no" 'String
@@ -481,8 +480,6 @@ L0:
         DataCon.SavePayroll(PRObj, ConObj)
     End Sub
     Private Function AutoSave(Optional ByRef NoCls As Boolean = False) As Boolean
-        Dim delPRRec As Boolean
-        Dim pID As Integer
         AutoSave = False
         ' The name check only runs when the form holds data. A blank form goes on to the payments
         ' check and the save.
@@ -1085,7 +1082,7 @@ L0:
         Dim DelDone As Boolean
         DelDone = False
         Dim DelBoxName As String = PRObj.ID
-        If Val(PRObj.ID) < 1 Then
+        If PRObj.ID < 1 Then
             DelDone = True
         Else
             If Delete() Then
