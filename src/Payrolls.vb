@@ -1081,7 +1081,7 @@ L0:
     Private Sub DeleteBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteBtn.Click
         Dim DelDone As Boolean
         DelDone = False
-        Dim DelBoxName As String = PRObj.ID
+        Dim DelID As String = PRObj.ID
         If PRObj.ID < 1 Then
             DelDone = True
         Else
@@ -1096,7 +1096,7 @@ L0:
             Dim Idx As Integer = 0
             ' PayrollListItem compares row tags, which hold the ID as text, so the ID is kept as a
             ' String.
-            Dim TmpLVI As ListViewItem = PayrollListItem(DelBoxName)
+            Dim TmpLVI As ListViewItem = PayrollListItem(DelID)
             If Not TmpLVI Is Nothing Then Idx = TmpLVI.Index
             TmpLVI = Nothing
             InitNew()
