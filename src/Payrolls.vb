@@ -1194,7 +1194,7 @@ L0:
     End Sub
 
     Private Sub Search_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles findPRef.KeyPress, findPName.KeyPress
-        If Asc(e.KeyChar) = 13 Then PopLV()
+        If Asc(e.KeyChar) = Keys.Enter Then PopLV()
     End Sub
 
     Private Sub Search_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles findPRef.KeyUp, findPName.KeyUp

@@ -30,7 +30,7 @@ Module misc
     ''' Lets a digit or Backspace through; any other key becomes 0.
     ''' </summary>
     Public Function fNbrI(ByVal KeyAscii As Short) As Short
-        If (KeyAscii >= Asc("0") And KeyAscii <= Asc("9")) Or KeyAscii = 8 Then Return KeyAscii
+        If (KeyAscii >= Asc("0") And KeyAscii <= Asc("9")) Or KeyAscii = Keys.Back Then Return KeyAscii
         Return 0
     End Function
 
